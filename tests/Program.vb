@@ -11,7 +11,7 @@ Public NotInheritable Class Program
     Public Sub New()
         UiThread.Start()
         For tries = 1 To 500
-            If Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).IsHandleCreated Then Exit For
+            If Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).InvokeRequired Then Exit For
             Thread.Sleep(20)
         Next
         Form = CType(Application.OpenForms(0), Form1)

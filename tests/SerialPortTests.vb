@@ -7,7 +7,7 @@ Public Class SerialPortTests
 
     <Fact>
     Public Sub OpenUsesTheTypedNameTurnsItGreenAndReopensAnOpenPort()
-        Using robot As New Robot(), program As New Program()
+        Using program As New Program(), robot As New Robot()
             program.Act(AddressOf OpenPort)
             Assert.Equal(Color.Green, program.Run(Function(f) f.tb_CommPortNumber.ForeColor))
             program.Act(Sub(f)
@@ -21,7 +21,7 @@ Public Class SerialPortTests
 
     <Fact>
     Public Sub EachChangedCommandIsSentOnce()
-        Using robot As New Robot(), program As New Program()
+        Using program As New Program(), robot As New Robot()
             program.Act(Sub(f)
                             OpenPort(f)
                             Program.Press(f, Keys.Up)
@@ -35,7 +35,7 @@ Public Class SerialPortTests
 
     <Fact>
     Public Sub CloseTurnsTheNameRedAndNothingIsSentWhileClosed()
-        Using robot As New Robot(), program As New Program()
+        Using program As New Program(), robot As New Robot()
             program.Act(Sub(f) f.Button1.PerformClick())
             Assert.Equal(Color.Red, program.Run(Function(f) f.tb_CommPortNumber.ForeColor))
             program.Act(Sub(f)
