@@ -58,11 +58,17 @@ Public Class Form1
         If SerialPort1.IsOpen Then
             SerialPort1.Close()
         End If
-        SerialPort1.PortName = tb_CommPortNumber.Text
+        ' A name that does not exist, is busy or is invalid leaves the port closed, and the name turns red.
+        Try
+            SerialPort1.PortName = tb_CommPortNumber.Text
 
-        If SerialPort1.IsOpen = False Then
-            SerialPort1.Open()
-        End If
+            If SerialPort1.IsOpen = False Then
+                SerialPort1.Open()
+            End If
+        Catch ex As IO.IOException
+        Catch ex As UnauthorizedAccessException
+        Catch ex As ArgumentException
+        End Try
 
         If SerialPort1.IsOpen Then
             tb_CommPortNumber.ForeColor = Color.Green

@@ -6,7 +6,7 @@ Public Class SerialPortTests
     End Sub
 
     <Fact>
-    Public Sub OpenUsesTheTypedNameTurnsItGreenAndReopensAnOpenPort()
+    Public Sub OpenUsesTheTypedNameTurnsItGreenReopensAnOpenPortAndTurnsAnUnopenedNameRed()
         Using program As New Program(), robot As New Robot()
             program.Act(AddressOf OpenPort)
             Assert.Equal(Color.Green, program.Run(Function(f) f.tb_CommPortNumber.ForeColor))
@@ -16,6 +16,14 @@ Public Class SerialPortTests
                         End Sub)
             Assert.True(program.Run(Function(f) f.SerialPort1.IsOpen AndAlso f.SerialPort1.PortName = Robot.PortName))
             Assert.Equal("b", robot.NextCommand())
+            For Each missingOrInvalid In {"no-such-port", ""}
+                program.Act(Sub(f)
+                                f.tb_CommPortNumber.Text = missingOrInvalid
+                                f.btnOpenClosePort.PerformClick()
+                            End Sub)
+                Assert.Equal(Color.Red, program.Run(Function(f) f.tb_CommPortNumber.ForeColor))
+                Assert.False(program.Run(Function(f) f.SerialPort1.IsOpen))
+            Next
         End Using
     End Sub
 
