@@ -27,12 +27,12 @@ Partial Class Form1
         Me.btnOpenClosePort = New System.Windows.Forms.Button()
         Me.tb_CommPortNumber = New System.Windows.Forms.TextBox()
         Me.tb_Command = New System.Windows.Forms.TextBox()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnClosePort = New System.Windows.Forms.Button()
         Me.list_ActionRecord = New System.Windows.Forms.ListBox()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.lab_Timer = New System.Windows.Forms.Label()
         Me.btn_StartRecord = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.btn_StartPlay = New System.Windows.Forms.Button()
         Me.list_Play = New System.Windows.Forms.ListBox()
         Me.tb_play = New System.Windows.Forms.TextBox()
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
@@ -73,14 +73,14 @@ Partial Class Form1
         Me.tb_Command.Text = "s"
         Me.tb_Command.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
-        'Button1
+        'btnClosePort
         '
-        Me.Button1.Location = New System.Drawing.Point(105, 12)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(66, 38)
-        Me.Button1.TabIndex = 4
-        Me.Button1.Text = "Close"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnClosePort.Location = New System.Drawing.Point(105, 12)
+        Me.btnClosePort.Name = "btnClosePort"
+        Me.btnClosePort.Size = New System.Drawing.Size(66, 38)
+        Me.btnClosePort.TabIndex = 4
+        Me.btnClosePort.Text = "Close"
+        Me.btnClosePort.UseVisualStyleBackColor = True
         '
         'list_ActionRecord
         '
@@ -115,15 +115,15 @@ Partial Class Form1
         Me.btn_StartRecord.Text = "Start Record"
         Me.btn_StartRecord.UseVisualStyleBackColor = True
         '
-        'Button2
+        'btn_StartPlay
         '
-        Me.Button2.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.Location = New System.Drawing.Point(312, 365)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(157, 41)
-        Me.Button2.TabIndex = 8
-        Me.Button2.Text = "Play"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.btn_StartPlay.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btn_StartPlay.Location = New System.Drawing.Point(312, 365)
+        Me.btn_StartPlay.Name = "btn_StartPlay"
+        Me.btn_StartPlay.Size = New System.Drawing.Size(157, 41)
+        Me.btn_StartPlay.TabIndex = 8
+        Me.btn_StartPlay.Text = "Play"
+        Me.btn_StartPlay.UseVisualStyleBackColor = True
         '
         'list_Play
         '
@@ -152,11 +152,11 @@ Partial Class Form1
         Me.ClientSize = New System.Drawing.Size(482, 545)
         Me.Controls.Add(Me.tb_play)
         Me.Controls.Add(Me.list_Play)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btn_StartPlay)
         Me.Controls.Add(Me.btn_StartRecord)
         Me.Controls.Add(Me.lab_Timer)
         Me.Controls.Add(Me.list_ActionRecord)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnClosePort)
         Me.Controls.Add(Me.tb_Command)
         Me.Controls.Add(Me.tb_CommPortNumber)
         Me.Controls.Add(Me.btnOpenClosePort)
@@ -171,12 +171,12 @@ Partial Class Form1
     Friend WithEvents btnOpenClosePort As System.Windows.Forms.Button
     Friend WithEvents tb_CommPortNumber As System.Windows.Forms.TextBox
     Friend WithEvents tb_Command As System.Windows.Forms.TextBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnClosePort As System.Windows.Forms.Button
     Friend WithEvents list_ActionRecord As System.Windows.Forms.ListBox
     Friend WithEvents Timer1 As Timer
     Friend WithEvents lab_Timer As Label
     Friend WithEvents btn_StartRecord As Button
-    Friend WithEvents Button2 As Button
+    Friend WithEvents btn_StartPlay As Button
     Friend WithEvents list_Play As ListBox
     Friend WithEvents tb_play As TextBox
     Friend WithEvents Timer2 As Timer

@@ -78,7 +78,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnClosePort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClosePort.Click
         If SerialPort1.IsOpen Then
             SerialPort1.Close()
         End If
@@ -121,7 +121,7 @@ Public Class Form1
     End Sub
 
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub btn_StartPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_StartPlay.Click
         If Not g_IsRePlayMode Then
             g_Timer_100mS = 0
             g_CurrentItemForPlay = 0
@@ -130,11 +130,11 @@ Public Class Form1
 
             Timer1.Start()
             g_IsRePlayMode = True
-            Button2.Text = "Play"
+            btn_StartPlay.Text = "Play"
             Timer2.Start()
         Else
             g_IsRePlayMode = False
-            Button2.Text = "Start Play"
+            btn_StartPlay.Text = "Start Play"
             Timer1.Stop()
             Timer2.Stop()
         End If
@@ -162,7 +162,7 @@ Public Class Form1
                 End If
             Else
                 g_IsRePlayMode = False
-                Button2.Text = "Start Play"
+                btn_StartPlay.Text = "Start Play"
                 Timer1.Stop()
                 Timer2.Stop()
             End If

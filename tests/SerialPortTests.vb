@@ -44,11 +44,11 @@ Public Class SerialPortTests
     <Fact>
     Public Sub CloseTurnsTheNameRedAndNothingIsSentWhileClosed()
         Using program As New Program(), robot As New Robot()
-            program.Act(Sub(f) f.Button1.PerformClick())
+            program.Act(Sub(f) f.btnClosePort.PerformClick())
             Assert.Equal(Color.Red, program.Run(Function(f) f.tb_CommPortNumber.ForeColor))
             program.Act(Sub(f)
                             OpenPort(f)
-                            f.Button1.PerformClick()
+                            f.btnClosePort.PerformClick()
                         End Sub)
             Assert.Equal(Color.Red, program.Run(Function(f) f.tb_CommPortNumber.ForeColor))
             program.Act(Sub(f)
